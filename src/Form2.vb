@@ -24,7 +24,7 @@ Public Class Form2
             Me.Visible = False
             ' Closing flushes buffered entries and releases the file before it is read. It is
             ' reopened for appending further down.
-            Form1.w.Close()
+            Form1._playedWriter.Close()
             Dim sr2 As New StreamReader(Application.StartupPath + "\PlayedSongs.txt")
             Dim q() As String = sr2.ReadToEnd().Split(vbLf)
             Form3.ProgressBar1.Maximum = q.Length
@@ -45,7 +45,7 @@ Public Class Form2
                 Exit Sub
             End If
             Try
-                Form1.w = New StreamWriter(Application.StartupPath + "\PlayedSongs.txt", True)
+                Form1._playedWriter = New StreamWriter(Application.StartupPath + "\PlayedSongs.txt", True)
                 ' Index 1 is the second entry. With fewer than two entries, the inner Catch skips
                 ' selection and focus.
                 ListView1.Items(1).Selected = True
@@ -85,11 +85,11 @@ Public Class Form2
         Try
             ' The appending writer must be closed before the file can be opened again to truncate
             ' it.
-            Form1.w.Close()
+            Form1._playedWriter.Close()
             Dim a As New StreamWriter(Application.StartupPath + "\PlayedSongs.txt", False)
             a.Write("")
             a.Close()
-            Form1.w = New StreamWriter(Application.StartupPath + "\PlayedSongs.txt", True)
+            Form1._playedWriter = New StreamWriter(Application.StartupPath + "\PlayedSongs.txt", True)
             ListView1.Clear()
         Catch ex As Exception
         End Try

@@ -58,7 +58,7 @@ Public Class Form4
     End Sub
 
     ''' <summary>
-    ''' Case-insensitive substring scan of Form1.p. When str2 is given, an entry matching either
+    ''' Case-insensitive substring scan of Form1._playlist. When str2 is given, an entry matching either
     ''' string is listed once.
     ''' </summary>
     Sub search(ByVal str As String, Optional ByVal str2 As String = Nothing)
@@ -69,8 +69,8 @@ Public Class Form4
             Me.Visible = False
             Form3.Show()
             ' Value runs from 0 to Length - 1, so it stays within this Maximum.
-            Form3.ProgressBar1.Maximum = Form1.p.Length
-            files = Form1.p
+            Form3.ProgressBar1.Maximum = Form1._playlist.Length
+            files = Form1._playlist
             str = str.ToLower()
             For i = 0 To files.Length - 1
                 Try
