@@ -43,7 +43,10 @@ Public Module User32Hook
             ' XK_F3 to XK_F12 are &HFFC0 to &HFFC9; VK_F3 to VK_F12 are &H72 to &H7B.
             Dim keycode As Integer = XKeysymToKeycode(display, New IntPtr(&HFFC0 + i))
             keys(keycode) = &H72 + i
-            XGrabKey(display, keycode, &H8000UI, XDefaultRootWindow(display), 1, 1, 1)
+            ' Grabbed alone and with Caps Lock and Num Lock, leaving other modifiers to the desktop.
+            For Each modifiers As UInteger In {0UI, 2UI, 16UI, 18UI}
+                XGrabKey(display, keycode, modifiers, XDefaultRootWindow(display), 1, 1, 1)
+            Next
         Next
         Dim xevent As IntPtr = Marshal.AllocHGlobal(192)
         Do
