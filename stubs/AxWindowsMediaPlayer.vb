@@ -147,6 +147,11 @@ Namespace AxWMPLib
             Return String.Format("{0}:{1:00}", CInt(Math.Floor(seconds)) \ 60, CInt(Math.Floor(seconds)) Mod 60)
         End Function
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then _clock.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 

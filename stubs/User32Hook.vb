@@ -20,6 +20,8 @@ Public Module User32Hook
     End Function
     <DllImport(X11)> Private Function XGrabKey(ByVal display As IntPtr, ByVal keycode As Integer, ByVal modifiers As UInteger, ByVal window As IntPtr, ByVal ownerEvents As Integer, ByVal pointerMode As Integer, ByVal keyboardMode As Integer) As Integer
     End Function
+    <DllImport(X11)> Private Function XPending(ByVal display As IntPtr) As Integer
+    End Function
     <DllImport(X11)> Private Function XNextEvent(ByVal display As IntPtr, ByVal xevent As IntPtr) As Integer
     End Function
 
@@ -50,6 +52,11 @@ Public Module User32Hook
         Next
         Dim xevent As IntPtr = Marshal.AllocHGlobal(192)
         Do
+            ' Polled, not blocked in XNextEvent, so the thread can end when the program exits.
+            If XPending(display) = 0 Then
+                Thread.Sleep(20)
+                Continue Do
+            End If
             XNextEvent(display, xevent)
             ' A KeyPress (type 2) carries its keycode at offset 84 of the XKeyEvent.
             If Marshal.ReadInt32(xevent) = 2 AndAlso _hook IsNot Nothing Then
