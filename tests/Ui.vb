@@ -79,7 +79,7 @@ Friend Module Ui
         WaitFor(Function()
                     found = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible)
                     Return found IsNot Nothing
-                End Function)
+                End Function, 30)
         Return found
     End Function
 
@@ -170,8 +170,8 @@ Friend Module Ui
     End Function
 
     ''' <summary>Drives the real pointer, then parks it in the corner, away from the forms.</summary>
-    Public Sub Xdotool(ByVal actions As String)
-        Process.Start("xdotool", actions & " mousemove 0 0").WaitForExit()
+    Public Sub Xdotool(ByVal actions As String, Optional ByVal park As Boolean = True)
+        Process.Start("xdotool", actions & If(park, " mousemove 0 0", "")).WaitForExit()
     End Sub
 
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
