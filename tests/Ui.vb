@@ -10,6 +10,7 @@ Imports MP
 ''' to a temporary folder, and the dialogs that block are answered here.
 ''' </summary>
 Friend Module Ui
+    ' Mono's embedding API, exported by the mono executable: sets the command line Command() reads.
     <DllImport("__Internal")>
     Private Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
     End Function
@@ -208,5 +209,6 @@ Public Class PlayerCollection
         GC.Collect()
         GC.WaitForPendingFinalizers()
         Threading.Thread.Sleep(1000)
+        Directory.Delete(Temp, True)
     End Sub
 End Class
