@@ -144,7 +144,8 @@ Namespace AxWMPLib
         End Sub
 
         Private Shared Function TimeText(ByVal seconds As Double) As String
-            Return String.Format("{0}:{1:00}", CInt(Math.Floor(seconds)) \ 60, CInt(Math.Floor(seconds)) Mod 60)
+            Dim whole As Integer = CInt(Math.Floor(seconds))
+            Return String.Format("{0}:{1:00}", whole \ 60, whole Mod 60)
         End Function
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)

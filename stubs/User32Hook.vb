@@ -40,6 +40,7 @@ Public Module User32Hook
 
     Private Sub Listen()
         Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim root As IntPtr = XDefaultRootWindow(display)
         Dim keys As New Dictionary(Of Integer, Integer)
         For i As Integer = 0 To 9
             ' XK_F3 to XK_F12 are &HFFC0 to &HFFC9; VK_F3 to VK_F12 are &H72 to &H7B.
@@ -47,7 +48,7 @@ Public Module User32Hook
             keys(keycode) = &H72 + i
             ' Grabbed alone and with Caps Lock and Num Lock, leaving other modifiers to the desktop.
             For Each modifiers As UInteger In {0UI, 2UI, 16UI, 18UI}
-                XGrabKey(display, keycode, modifiers, XDefaultRootWindow(display), 1, 1, 1)
+                XGrabKey(display, keycode, modifiers, root, 1, 1, 1)
             Next
         Next
         Dim xevent As IntPtr = Marshal.AllocHGlobal(192)

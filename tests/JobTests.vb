@@ -45,7 +45,7 @@ Public Class JobTests
         Assert.Equal(Title(list(1)), Run(Function() player.Songname.Text))
         Raise(player.Label5)
         Assert.Equal(Title(list(0)), Run(Function() player.Songname.Text))
-        Assert.Equal({list(1), list(0)}, CloseAndReadLog(player).Skip(0).Reverse().Take(2).Reverse())
+        Assert.Equal({list(1), list(0)}, CloseAndReadLog(player).Reverse().Take(2).Reverse())
     End Sub
 
     <Fact>
