@@ -544,11 +544,11 @@ Public Class Form1
 
                     s = _playlist(LastIndex)
                 Else
-                    ' Advanced before use and wrapped to 0 on reaching Length; with 4 songs, index
+                    ' Advanced before use and wrapped to 0 on reaching or passing Length; with 4 songs, index
                     ' 3 goes to 0. An empty playlist throws on the read below and the Catch
                     ' swallows it, so nothing plays.
                     LastIndex = LastIndex + 1
-                    If LastIndex = _playlist.Length Then LastIndex = 0
+                    If LastIndex >= _playlist.Length Then LastIndex = 0
 
                     s = _playlist(LastIndex)
 

@@ -52,6 +52,17 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub AShorterFolderDroppedAfterTheLastSongPlaysItsSong()
+        Dim player As Form1 = Start(Songs("a.mp3", "b.mp3", "c.mp3"))
+        Dim list As String() = Run(Function() player._playlist)
+        Key(player, Keys.F8)
+        Key(player, Keys.F8)
+        Assert.Equal(Title(list(2)), Run(Function() player.Songname.Text))
+        Raise(player, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {Songs("d.mp3")}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Assert.Equal("d", Run(Function() player.Songname.Text))
+    End Sub
+
+    <Fact>
     Sub WhenASongEndsTheNextStartsByItself()
         Dim player As Form1 = Start(Songs("a.mp3", "b.mp3"))
         Dim list As String() = Run(Function() player._playlist)
