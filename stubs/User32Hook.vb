@@ -24,6 +24,8 @@ Public Module User32Hook
     End Function
     <DllImport(X11)> Private Function XNextEvent(ByVal display As IntPtr, ByVal xevent As IntPtr) As Integer
     End Function
+    <DllImport(X11)> Private Function XCloseDisplay(ByVal display As IntPtr) As Integer
+    End Function
 
     Public Sub Install(ByVal proc As IntPtr)
         _hook = Marshal.GetDelegateForFunctionPointer(proc, GetType(HookProc))
@@ -34,8 +36,12 @@ Public Module User32Hook
         End If
     End Sub
 
+    ' Ends the listener and waits for it, so the keys are free again when unhooking returns.
     Public Sub Uninstall()
         _hook = Nothing
+        Dim listener As Thread = _listener
+        _listener = Nothing
+        listener?.Join()
     End Sub
 
     Private Sub Listen()
@@ -52,8 +58,8 @@ Public Module User32Hook
             Next
         Next
         Dim xevent As IntPtr = Marshal.AllocHGlobal(192)
-        Do
-            ' Polled, not blocked in XNextEvent, so the thread can end when the program exits.
+        Do While _listener Is Thread.CurrentThread
+            ' Polled, not blocked in XNextEvent, so the thread can end when unhooked or at exit.
             If XPending(display) = 0 Then
                 Thread.Sleep(20)
                 Continue Do
@@ -64,6 +70,9 @@ Public Module User32Hook
                 _context.Post(AddressOf Deliver, keys(Marshal.ReadInt32(xevent, 84)))
             End If
         Loop
+        ' Closing the connection releases its grabs.
+        XCloseDisplay(display)
+        Marshal.FreeHGlobal(xevent)
     End Sub
 
     Private Sub Deliver(ByVal vkCode As Object)
