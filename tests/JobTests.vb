@@ -190,15 +190,14 @@ Public Class JobTests
     Sub DroppingAFolderOrAFilePlaysIt()
         Dim old As String = Songs("a.mp3")
         Dim player As Form1 = Start(old)
-        Dim drop As Func(Of String, DragEventArgs) = Function(item) New DragEventArgs(New DataObject(DataFormats.FileDrop, {item}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        Raise(player, "OnDragDrop", drop(Songs("notes.txt")), wait:=False)
+        Raise(player, "OnDragDrop", Drop(Songs("notes.txt")), wait:=False)
         Assert.Equal("Your path contains no MP3 or WMA files.", Answer())
         Assert.True(WaitFor(Function() player.Folderpath.Text = old AndAlso Settings.dirlink = old))
         Dim dropped As String = Songs("c.mp3")
-        Raise(player, "OnDragDrop", drop(dropped))
+        Raise(player, "OnDragDrop", Drop(dropped))
         Assert.Equal(dropped, Saved(Function(s) s.dirlink))
         Assert.Equal("c", Run(Function() player.Songname.Text))
-        Raise(player, "OnDragDrop", drop(Path.Combine(old, "a.mp3")))
+        Raise(player, "OnDragDrop", Drop(Path.Combine(old, "a.mp3")))
         Assert.Equal("a", Run(Function() player.Songname.Text))
     End Sub
 

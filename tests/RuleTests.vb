@@ -58,7 +58,7 @@ Public Class RuleTests
         Key(player, Keys.F8)
         Key(player, Keys.F8)
         Assert.Equal(Title(list(2)), Run(Function() player.Songname.Text))
-        Raise(player, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {Songs("d.mp3")}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Raise(player, "OnDragDrop", Drop(Songs("d.mp3")))
         Assert.Equal("d", Run(Function() player.Songname.Text))
     End Sub
 

@@ -156,6 +156,11 @@ Friend Module Ui
         If wait Then Run(raiseIt) Else Post(raiseIt)
     End Sub
 
+    ''' <summary>A drop of one file or folder, as a file manager hands it over.</summary>
+    Public Function Drop(ByVal item As String) As DragEventArgs
+        Return New DragEventArgs(New DataObject(DataFormats.FileDrop, {item}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+    End Function
+
     Public Function Mouse(Optional ByVal x As Integer = 0) As MouseEventArgs
         Return New MouseEventArgs(MouseButtons.Left, 1, x, 0, 0)
     End Function
