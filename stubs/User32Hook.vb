@@ -66,7 +66,7 @@ Public Module User32Hook
             End If
             XNextEvent(display, xevent)
             ' A KeyPress (type 2) carries its keycode at offset 84 of the XKeyEvent.
-            If Marshal.ReadInt32(xevent) = 2 AndAlso _hook IsNot Nothing Then
+            If Marshal.ReadInt32(xevent) = 2 Then
                 _context.Post(AddressOf Deliver, keys(Marshal.ReadInt32(xevent, 84)))
             End If
         Loop
