@@ -1,14 +1,14 @@
 ' Stand-in for the delivery side of user32.dll's low-level keyboard hook: libuser32.so (user32.c)
 ' hands the hook procedure here. A background thread grabs F3 to F12 on the X display's root
-' window and, for each press, calls the hook on the thread that installed it, as Windows does,
-' with nCode 0, WM_KEYDOWN and a pointer to the key's virtual-key code.
+' window and, for each press, calls every installed hook on the thread that installed it, as
+' Windows does, with nCode 0, WM_KEYDOWN and a pointer to the key's virtual-key code.
 Imports System.Runtime.InteropServices
 Imports System.Threading
 
 Public Module User32Hook
     Private Delegate Function HookProc(ByVal nCode As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     Private Const X11 As String = "libX11.so.6"
-    Private _hook As [Delegate]
+    Private ReadOnly _hooks As New Dictionary(Of IntPtr, [Delegate])
     Private _context As SynchronizationContext
     Private _listener As Thread
 
@@ -27,8 +27,8 @@ Public Module User32Hook
     <DllImport(X11)> Private Function XCloseDisplay(ByVal display As IntPtr) As Integer
     End Function
 
-    Public Sub Install(ByVal proc As IntPtr)
-        _hook = Marshal.GetDelegateForFunctionPointer(proc, GetType(HookProc))
+    Public Sub Install(ByVal handle As IntPtr, ByVal proc As IntPtr)
+        _hooks(handle) = Marshal.GetDelegateForFunctionPointer(proc, GetType(HookProc))
         _context = SynchronizationContext.Current
         If _listener Is Nothing Then
             _listener = New Thread(AddressOf Listen) With {.IsBackground = True}
@@ -36,9 +36,11 @@ Public Module User32Hook
         End If
     End Sub
 
-    ' Ends the listener and waits for it, so the keys are free again when unhooking returns.
-    Public Sub Uninstall()
-        _hook = Nothing
+    ' Removing the last hook ends the listener and waits for it, so the keys are free again when
+    ' unhooking returns.
+    Public Sub Uninstall(ByVal handle As IntPtr)
+        _hooks.Remove(handle)
+        If _hooks.Count > 0 Then Return
         Dim listener As Thread = _listener
         _listener = Nothing
         listener?.Join()
@@ -79,7 +81,10 @@ Public Module User32Hook
         Dim lParam As IntPtr = Marshal.AllocHGlobal(24)
         Marshal.WriteInt32(lParam, CInt(vkCode))
         Try
-            _hook?.DynamicInvoke(0, New IntPtr(&H100), lParam)
+            ' Each hook passes the key on with CallNextHookEx, so the whole chain sees it.
+            For Each hook As [Delegate] In New List(Of [Delegate])(_hooks.Values)
+                hook.DynamicInvoke(0, New IntPtr(&H100), lParam)
+            Next
         Finally
             Marshal.FreeHGlobal(lParam)
         End Try
