@@ -382,7 +382,7 @@ Public Class Form1
 
         ' 13 is WH_KEYBOARD_LL. With no module and thread 0, the hook sees key presses for the
         ' whole desktop, so the function keys work while other windows have focus. The handle is
-        ' released in FormClosed.
+        ' released in FormClosed, and in Button22_Click before it loads the form again.
         _hookID = SetWindowsHookEx(13, ThisWillReplaceCurrentProcess, IntPtr.Zero, 0)
 
         Opacity = 1
@@ -650,10 +650,11 @@ Public Class Form1
             Catch ex As Exception
 
             End Try
-
+            UnhookWindowsHookEx(_hookID)
 
             My.Settings.Save()
-            ' Reloading rescans the folder and reopens the log writer closed above.
+            ' Reloading rescans the folder, reopens the log writer and installs again the hook
+            ' released above.
             me_Load(Me, EventArgs.Empty)
         End If
 

@@ -22,7 +22,11 @@ Public Class JobTests
         ChooseFolder(player, chosen)
         Assert.True(WaitFor(Function() player._playlist.Length = 2 AndAlso player.Folderpath.Text = chosen))
         Assert.Equal(chosen, Saved(Function(s) s.dirlink))
-        Key(player, Keys.F8)
+        ' A real F8 through the hook, once its keys are grabbed again, plays the second song once.
+        Threading.Thread.Sleep(1000)
+        Xdotool("key F8")
+        Assert.True(WaitFor(Function() player.Songname.Text <> "Press F8 to start"))
+        Assert.Equal(Title(Run(Function() player._playlist(1))), Run(Function() player.Songname.Text))
         Assert.Equal(Run(Function() player._playlist(1)), CloseAndReadLog(player).Last())
     End Sub
 
