@@ -358,8 +358,7 @@ Public Class Form1
 
         AllowDrop = True
 
-        ' Turned off so NextSong can run on the worker thread started from StatusChange without
-        ' raising the cross-thread InvalidOperationException.
+        ' Turned off, as in the other forms; Form1 touches its controls on the UI thread only.
         Control.CheckForIllegalCrossThreadCalls = False
 
         OldTime = DateTime.Now
@@ -702,11 +701,8 @@ Public Class Form1
     Private Sub AxWindowsMediaPlayer1_StatusChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxWindowsMediaPlayer1.StatusChange
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsMediaEnded Then
 
-            ' The next song is started on a separate thread, outside this event handler. It
-            ' updates labels and the progress bar from that thread, which relies on the
-            ' cross-thread check being turned off at load.
-            Dim t As New Threading.Thread(AddressOf Nextsongtoplay)
-            t.Start()
+            ' The next song is started on the UI thread once this event handler has returned.
+            BeginInvoke(New MethodInvoker(AddressOf Nextsongtoplay))
         End If
 
         CheckPlayState()

@@ -67,6 +67,8 @@ Public Class RuleTests
         Dim player As Form1 = Start(Songs("a.mp3", "b.mp3"))
         Dim list As String() = Run(Function() player._playlist)
         Key(player, Keys.F8)
+        ' Raises the error WinForms raises for a control touched off its thread, as Windows does.
+        Control.CheckForIllegalCrossThreadCalls = True
         Assert.True(WaitFor(Function() player.Songname.Text = Title(list(0)) AndAlso player.Label4.Text = "Pause (F7)", 4))
     End Sub
 
