@@ -449,9 +449,9 @@ Public Class Form1
 
             For i = 0 To Files.Length - 1
 
-                ' The test looks for "mp3" or "wma" anywhere in the lowercased full path, not only
-                ' in the extension.
-                If Files(i).ToLower.Contains("mp3") Or Files(i).ToLower.Contains("wma") Then
+                ' The test looks at the lowercased extension only, so a folder named mp3 adds no
+                ' other files.
+                If Files(i).ToLower.EndsWith(".mp3") Or Files(i).ToLower.EndsWith(".wma") Then
                     _playlist(a) = Files(i)
                     a = a + 1
                 Else

@@ -16,11 +16,11 @@ Public Class RuleTests
     End Sub
 
     <Theory>
-    <InlineData(True, 3)>
-    <InlineData(False, 2)>
-    Sub TheScanTakesMp3OrWmaAnywhereInThePath(ByVal subDir As Boolean, ByVal expected As Integer)
+    <InlineData(True, 2)>
+    <InlineData(False, 1)>
+    Sub TheScanTakesOnlyMp3OrWmaFiles(ByVal subDir As Boolean, ByVal expected As Integer)
         Run(Sub() Settings.SubDir = subDir)
-        Dim player As Form1 = Start(Songs("a.mp3", "mp3 list.txt", "b.txt", "sub/c.WMA"))
+        Dim player As Form1 = Start(Path.Combine(Songs("mp3/a.mp3", "mp3/mp3 list.txt", "mp3/sub/c.WMA"), "mp3"))
         Assert.Equal(expected, Run(Function() player._playlist.Length))
     End Sub
 
