@@ -176,7 +176,7 @@ Public Class Form1
         If IsDirectory Then
 
             ' The new folder is saved before scanning because InitalizeDirectory reads it from the
-            ' settings. It is put back if no MP3 or WMA is found.
+            ' settings. It is put back and rescanned if no MP3 or WMA is found.
             Dim LastFolder As String = My.Settings.dirlink
             My.Settings.dirlink = file
             My.Settings.Save()
@@ -191,6 +191,7 @@ Public Class Form1
 
                 End Try
                 My.Settings.Save()
+                InitalizeDirectory()
             Else
                 NextSong()
             End If

@@ -197,6 +197,8 @@ Public Class JobTests
         Raise(player, "OnDragDrop", Drop(Songs("notes.txt")), wait:=False)
         Assert.Equal("Your path contains no MP3 or WMA files.", Answer())
         Assert.True(WaitFor(Function() player.Folderpath.Text = old AndAlso Settings.dirlink = old))
+        Key(player, Keys.F8)
+        Assert.Equal("a", Run(Function() player.Songname.Text))
         Dim dropped As String = Songs("c.mp3")
         Raise(player, "OnDragDrop", Drop(dropped))
         Assert.Equal(dropped, Saved(Function(s) s.dirlink))
