@@ -79,7 +79,7 @@ Public Class Form4
                         ' twice.
                         ListView1.Items.Add(files(i)) : GoTo rr
                     ElseIf str2 <> Nothing Then
-                        If files(i).ToLower.Contains(str2) Then ListView1.Items.Add(files(i))
+                        If files(i).ToLower.Contains(str2.ToLower) Then ListView1.Items.Add(files(i))
                     End If
                 Catch ex As Exception
                 End Try

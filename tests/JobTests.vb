@@ -170,7 +170,7 @@ Public Class JobTests
 
     <Fact>
     Sub SearchMatchesAsTypedOrAsBothChineseFormsAndPlays()
-        Dim player As Form1 = Start(Songs("Alpha.mp3", "简体歌.mp3", "簡單.mp3"))
+        Dim player As Form1 = Start(Songs("Alpha.mp3", "简体歌.mp3", "簡單.mp3", "Ab單.mp3"))
         Key(player, Keys.F3)
         Dim search As Form4 = Run(Function() Global.MP.My.MyProject.Forms.Form4)
         Dim found As Func(Of String) = Function() Run(Function() String.Join("|", search.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) Title(i.Text))))
@@ -181,6 +181,9 @@ Public Class JobTests
         Run(Sub() search.TextBox1.Text = "體")
         Raise(search.Button1)
         Assert.Equal("简体歌", found())
+        Run(Sub() search.TextBox1.Text = "AB单")
+        Raise(search.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal("Ab單", found())
         Run(Sub() search.TextBox1.Text = "简")
         Raise(search.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Contains("簡單", found())
