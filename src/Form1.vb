@@ -13,6 +13,12 @@ Public Class Form1
     Public Structure MARGINS
         <FieldOffset(0)> _
         Public LeftWidth As Integer
+        <FieldOffset(4)> _
+        Public RightWidth As Integer
+        <FieldOffset(8)> _
+        Public TopHeight As Integer
+        <FieldOffset(12)> _
+        Public BottomHeight As Integer
 
     End Structure
     Public Delegate Function KeyboardHookProc(ByVal nCode As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr

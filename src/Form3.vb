@@ -8,6 +8,9 @@ Public Class Form3
     <StructLayout(LayoutKind.Explicit)> _
     Public Structure MARGINS
         <FieldOffset(0)> Public Margin As Integer
+        <FieldOffset(4)> Public RightMargin As Integer
+        <FieldOffset(8)> Public TopMargin As Integer
+        <FieldOffset(12)> Public BottomMargin As Integer
     End Structure
     Private Sub me_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim v As New MARGINS

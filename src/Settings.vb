@@ -101,5 +101,11 @@ Public Class Settings
     Public Structure MARGINS
         <FieldOffset(0)> _
         Public LeftWidth As Integer
+        <FieldOffset(4)> _
+        Public RightWidth As Integer
+        <FieldOffset(8)> _
+        Public TopHeight As Integer
+        <FieldOffset(12)> _
+        Public BottomHeight As Integer
     End Structure
 End Class
