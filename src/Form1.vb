@@ -176,6 +176,7 @@ Public Class Form1
 
     Private Sub Me_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim filePaths As Array = DirectCast(e.Data.GetData(DataFormats.FileDrop), Array)
+        If filePaths Is Nothing Then Exit Sub
         ' Only the first dropped item is used.
         Dim file As String = filePaths.GetValue(0).ToString
         Dim IsDirectory As Boolean = (IO.File.GetAttributes(file) And IO.FileAttributes.Directory) = IO.FileAttributes.Directory
@@ -593,7 +594,7 @@ Public Class Form1
 
         ' Syncs LastIndex to an explicitly given file, compared case-insensitively, so sequential
         ' play continues after it. A file outside the playlist leaves LastIndex unchanged.
-        If file <> Nothing Then
+        If file <> Nothing And _playlist IsNot Nothing Then
             For i = 0 To _playlist.Length - 1
                 If _playlist(i).ToLower.Equals(file.ToLower) Then
                     LastIndex = i
