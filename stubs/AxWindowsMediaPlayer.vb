@@ -26,7 +26,7 @@ Namespace AxWMPLib
         Private _offset As Double
         Private _since As DateTime
         Private _changes As Integer
-        ' Created on the control's thread, so state changes made on any thread are raised there.
+        ' Raises each state change after the call that made it, and ends a song at its duration.
         Private WithEvents _clock As New Timer With {.Interval = 50, .Enabled = True}
 
         Public Event StatusChange As EventHandler
@@ -123,11 +123,9 @@ Namespace AxWMPLib
         End Sub
 
         Private Sub SetState(ByVal state As WMPLib.WMPPlayState)
-            SyncLock Me
-                If _state = state Then Return
-                _state = state
-                _changes += 1
-            End SyncLock
+            If _state = state Then Return
+            _state = state
+            _changes += 1
         End Sub
 
         Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _clock.Tick
@@ -136,9 +134,7 @@ Namespace AxWMPLib
                 SetState(WMPLib.WMPPlayState.wmppsMediaEnded)
             End If
             Do While _changes > 0
-                SyncLock Me
-                    _changes -= 1
-                End SyncLock
+                _changes -= 1
                 RaiseEvent StatusChange(Me, EventArgs.Empty)
             Loop
         End Sub
