@@ -277,7 +277,7 @@ Public Class Form1
     Dim lastptx As Integer
     Dim lastpty As Integer
 
-    Private Sub PicPreview_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         dragging = True
         ' The cursor's offset inside the window. MouseMove keeps it constant so the form follows
         ' the cursor.
@@ -287,7 +287,7 @@ Public Class Form1
         lastpty = e.Y
     End Sub
 
-    Private Sub PicPreview_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If Control.MouseButtons = Windows.Forms.MouseButtons.Left Then
             If dragging Then
                 Dim xmov As Integer
@@ -299,7 +299,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub PicPreview_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         dragging = False
     End Sub
 
@@ -389,7 +389,7 @@ Public Class Form1
 
         ' 13 is WH_KEYBOARD_LL. With no module and thread 0, the hook sees key presses for the
         ' whole desktop, so the function keys work while other windows have focus. The handle is
-        ' released in FormClosed, and in Button22_Click before it loads the form again.
+        ' released in FormClosed, and in Label7_Click before it loads the form again.
         _hookID = SetWindowsHookEx(13, ThisWillReplaceCurrentProcess, IntPtr.Zero, 0)
 
         Opacity = 1
@@ -482,7 +482,7 @@ Public Class Form1
                 Else
                     MsgBox("Path not working, may due to premission problems or lost in connections.")
                 End If
-                Button22_Click(Me, EventArgs.Empty)
+                Label7_Click(Me, EventArgs.Empty)
             End If
         End Try
 
@@ -637,7 +637,7 @@ Public Class Form1
 
         Return True
     End Function
-    Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Songname.Click  'Used to copy
+    Private Sub Songname_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Songname.Click  'Used to copy
         Try
             ClipboardCopyFiles(AxWindowsMediaPlayer1.URL.ToString)
             MsgBox("File copied to Clipboard")
@@ -647,7 +647,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
+    Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
         FolderBrowserDialog1.SelectedPath = My.Settings.dirlink
         FolderBrowserDialog1.Description = "Select desired folder for playing songs"
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -717,7 +717,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
+    Private Sub Label6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
         Try
             Form2.Show()
             Form2.BringToFront()
@@ -781,7 +781,7 @@ Public Class Form1
         ' visible window show nothing.
         ShowTooTip(Songname.Text, "is now playing", 0.5)
     End Sub
-    Private Sub Form1_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ResizeMe()
     End Sub
 
@@ -789,7 +789,7 @@ Public Class Form1
         stopsong()
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label9.Click
+    Private Sub Label9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label9.Click
         Dim s As String
 
         s = "RalneVio MP3 Player is a simple MP3 Player which drives your music experience in a more rational way; " & vbLf & vbLf & "Useful keys: "
@@ -834,7 +834,7 @@ Public Class Form1
         Form4.WindowState = FormWindowState.Normal
         Form4.Activate()
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
+    Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         showForm4()
     End Sub
 

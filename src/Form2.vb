@@ -2,7 +2,7 @@ Imports System.Runtime.InteropServices
 Imports System.IO
 Public Class Form2
 
-    Private Sub mbox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form2_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.DialogResult = System.Windows.Forms.DialogResult.No
             Me.Close()

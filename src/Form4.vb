@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 Public Class Form4
 
-    Private Sub mbox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form4_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.DialogResult = System.Windows.Forms.DialogResult.No
             Me.Close()
