@@ -41,14 +41,14 @@ Public Class Form1
     ''' function pointer, and a delegate with no managed reference could be garbage-collected while
     ''' the hook still calls it.
     ''' </summary>
-    Private ThisWillReplaceCurrentProcess As KeyboardHookProc = AddressOf selfassigncommands
+    Private _hookProc As KeyboardHookProc = AddressOf selfassigncommands
     Const WM_KEYDOWN As Int32 = &H100
     Dim _hookID As IntPtr = IntPtr.Zero
     Public IP As String = ""     'Global IP string
     Dim cs As New Net.Sockets.TcpClient
     Dim ns As Net.Sockets.NetworkStream
     Dim lastfile As String
-    Dim r1 As String
+    Dim FileCount As String
     Dim r2 As String
     Dim Loaded As Boolean = False
     Dim LastIndex As Integer = 0
@@ -390,7 +390,7 @@ Public Class Form1
         ' 13 is WH_KEYBOARD_LL. With no module and thread 0, the hook sees key presses for the
         ' whole desktop, so the function keys work while other windows have focus. The handle is
         ' released in FormClosed, and in Label7_Click before it loads the form again.
-        _hookID = SetWindowsHookEx(13, ThisWillReplaceCurrentProcess, IntPtr.Zero, 0)
+        _hookID = SetWindowsHookEx(13, _hookProc, IntPtr.Zero, 0)
 
         Opacity = 1
         ' An existing log is always appended to, never truncated.
@@ -472,7 +472,7 @@ Public Class Form1
             a = a - 1
             ReDim Preserve _playlist(a)
             ' Kept as a string; only the Help text shows it.
-            r1 = _playlist.Length
+            FileCount = _playlist.Length
 
         Catch ex As Exception
 
@@ -806,7 +806,7 @@ Public Class Form1
         s = s & vbLf & "Drag a song to play it."
 
 
-        s = s & vbLf & vbLf & "Your current path contains " & r1 & " files"
+        s = s & vbLf & vbLf & "Your current path contains " & FileCount & " files"
         s = s & vbLf & "RalneVio Music Player - Version " & My.Application.Info.Version.ToString
         MsgBox(s)
 
