@@ -59,14 +59,12 @@ Public Class Form1
 
     Public Sub GlassEffect()
 
-        Dim hWnd As System.IntPtr
         Dim margin As New MARGINS
         ' -1 asks DWM to extend the frame over the whole client area.
         margin.LeftWidth = -1
-        hWnd = Me.Handle
 
         Try
-            Dim result As Integer = DwmExtendFrameIntoClientArea(hWnd, margin)
+            DwmExtendFrameIntoClientArea(Me.Handle, margin)
         Catch ex As Exception
 
         End Try
@@ -226,7 +224,7 @@ Public Class Form1
             Dim AU As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationColor", "00000000")
 
 
-            Dim ColorizationColor As Long = Convert.ToInt32(CStr(CLng(AU.ToString)), 10)
+            Dim ColorizationColor As Integer = CInt(AU)
 
 
             Dim col As System.Drawing.Color = System.Drawing.Color.FromArgb(ColorizationColor)
@@ -290,10 +288,6 @@ Public Class Form1
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If Control.MouseButtons = Windows.Forms.MouseButtons.Left Then
             If dragging Then
-                Dim xmov As Integer
-                Dim ymov As Integer
-                xmov = Control.MousePosition.X
-                ymov = Control.MousePosition.Y
                 Me.Location = New Point(Control.MousePosition.X - x, Control.MousePosition.Y - y)
             End If
         End If
@@ -374,14 +368,12 @@ Public Class Form1
 
         Dim margin As New MARGINS
         margin.LeftWidth = -1
-        Dim hWnd As System.IntPtr
-        hWnd = Me.Handle
         Try
-            Dim result As Integer = DwmExtendFrameIntoClientArea(hWnd, margin)
+            DwmExtendFrameIntoClientArea(Me.Handle, margin)
         Catch ex As Exception
 
             ' Only a thrown exception, such as dwmapi.dll being absent, falls back to the
-            ' background image. An error HRESULT in result leaves the plain black background.
+            ' background image. An error HRESULT returned leaves the plain black background.
             Me.BackgroundImageLayout = ImageLayout.Stretch
             Me.BackgroundImage = My.Resources.bg7
         End Try
@@ -439,12 +431,12 @@ Public Class Form1
             ' error the scan falls back to the top folder only.
             Try
                 If My.Settings.SubDir Then
-                    Files = Directory.GetFiles(My.Settings.dirlink.ToString, "*", SearchOption.AllDirectories)
+                    Files = Directory.GetFiles(My.Settings.dirlink, "*", SearchOption.AllDirectories)
                 Else
-                    Files = Directory.GetFiles(My.Settings.dirlink.ToString, "*")
+                    Files = Directory.GetFiles(My.Settings.dirlink, "*")
                 End If
             Catch ex As Exception
-                Files = Directory.GetFiles(My.Settings.dirlink.ToString, "*")
+                Files = Directory.GetFiles(My.Settings.dirlink, "*")
             End Try
 
 
@@ -504,8 +496,7 @@ Public Class Form1
     ''' the same number. Min and max are swapped when given in reverse.
     ''' </summary>
     Function RandomNumber(ByVal MaxNumber As Integer, Optional ByVal MinNumber As Integer = 0) As Integer
-        Dim tspTemp As New TimeSpan
-        tspTemp = Date.Now.Subtract(OldTime)
+        Dim tspTemp As TimeSpan = Date.Now.Subtract(OldTime)
         Dim oRandomClass As New Random(tspTemp.TotalMilliseconds)
         Dim intTemp As Integer
         If MinNumber > MaxNumber Then
@@ -624,10 +615,8 @@ Public Class Form1
 
     End Sub
     Function ClipboardCopyFiles(ByVal File As String) As Boolean
-        Dim _
-            Temp As DataObject = New DataObject
-        Dim _
-            lstData As String() = New String() {File}
+        Dim Temp As New DataObject
+        Dim lstData As String() = {File}
         ' FileDrop lets Explorer paste the file itself rather than its path text. Always returns
         ' True; a failure throws instead.
         Temp.SetData(DataFormats.FileDrop, False, lstData)
@@ -760,7 +749,7 @@ Public Class Form1
             ' 50) / 20 = 24.65, stored as 25. The result is then kept between 12 and Height / 6
             ' (36 for height 215). An empty title divides by zero, the Integer conversion throws,
             ' and the font stays as it was.
-            Dim FontSize As Integer = (CInt(Me.Size.Width) - 50) / CInt(Songname.Text.Length)
+            Dim FontSize As Integer = (Me.Size.Width - 50) / Songname.Text.Length
             If FontSize < 12 Then
                 FontSize = 12
             ElseIf FontSize > CInt(Me.Size.Height / 6) Then
@@ -861,9 +850,6 @@ Public Class Form1
             Dim p As Double = x / ww
             Dim r As Double = p * AxWindowsMediaPlayer1.currentMedia.duration
 
-            ww = 0
-            x = 0
-            p = 0
             AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = CInt(r)
             AxWindowsMediaPlayer1.Ctlcontrols.play()
 

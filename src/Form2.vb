@@ -34,7 +34,7 @@ Public Class Form2
                 ListView1.Items.Add(q(i))
                 ' The value is Length - i. With 5 pieces, i runs from 3 down to 0, giving 2 to 5,
                 ' so it never exceeds Maximum.
-                Form3.ProgressBar1.Value = (0 - i) + (q.Length)
+                Form3.ProgressBar1.Value = q.Length - i
                 Application.DoEvents()
             Next
             sr2.Close()

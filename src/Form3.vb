@@ -16,10 +16,9 @@ Public Class Form3
         Dim v As New MARGINS
         ' A margin of -1 asks DWM to extend the frame over the whole client area.
         v.Margin = -1
-        Dim m As IntPtr = Me.Handle
         Try
             ' The Catch covers systems where dwmapi.dll cannot be loaded.
-            Dim a = DwmExtendFrameIntoClientArea(m, v)
+            DwmExtendFrameIntoClientArea(Me.Handle, v)
         Catch ex As Exception
         End Try
         Application.DoEvents()

@@ -31,9 +31,8 @@ Public Class Form4
         MakeNewLabel(Label11)
         Dim v As New MARGINS
         v.Margin = -1
-        Dim m As IntPtr = Me.Handle
         Try
-            Dim a = DwmExtendFrameIntoClientArea(m, v)
+            DwmExtendFrameIntoClientArea(Me.Handle, v)
         Catch ex As Exception
         End Try
         Me.Activate()
@@ -45,7 +44,6 @@ Public Class Form4
             ' Converting to both scripts lets a name stored in either spelling match.
             Dim text1 As String = StrConv(TextBox1.Text, VbStrConv.SimplifiedChinese)
             Dim text0 As String = StrConv(TextBox1.Text, VbStrConv.TraditionalChinese)
-            If TextBox1.Text = "" Then Exit Sub
             Search(text1, text0)
         ElseIf e.KeyCode = Keys.Escape Then
             Me.Close()

@@ -48,12 +48,10 @@ Public Class Settings
 
         Dim frameMargins As New MARGINS
         frameMargins.LeftWidth = -1
-        Dim windowHandle As IntPtr = Me.Handle
 
-        Dim result As Integer
         ' On systems without dwmapi.dll the call throws; catching it lets the dialog still load.
         Try
-            result = DwmExtendFrameIntoClientArea(windowHandle, frameMargins)
+            DwmExtendFrameIntoClientArea(Me.Handle, frameMargins)
 
         Catch ex As Exception
 
